@@ -1,0 +1,1 @@
+A marker file: the page is precompiled into bin/App.dll.
