@@ -52,6 +52,12 @@ Public Class DSDepWiseHtmlRptSettingsTests
         Return form.AllKeys.Where(Function(name) name.EndsWith("$txtHtmlFileName")).ToList()
     End Function
 
+    ''' <summary>How the row of the given box stands in SavedNames once it is stored.</summary>
+    Private Shared Function AsSaved(ByVal form As NameValueCollection, ByVal box As String) As String
+        Dim field As Func(Of String, String) = Function(name) form(box.Replace("txtHtmlFileName", name))
+        Return field("hiddepcode") & "/" & field("hidSpCode") & "=" & form(box) & "|" & field("hidRptfilename")
+    End Function
+
     Private Shared Function Query(ByVal sql As String, ByVal ParamArray values As String()) As List(Of String)
         Dim rows As New List(Of String)
         Using connection As New NpgsqlConnection(ConnectionString)
@@ -97,7 +103,6 @@ Public Class DSDepWiseHtmlRptSettingsTests
     Public Sub SaveStoresTheTypedNamesAndKeepsThemInTheBoxes()
         Dim form As NameValueCollection = Fields(OpenPage())
         Dim box As String = FileNameBoxes(form)(0)
-        Dim pair As String = form(box.Replace("txtHtmlFileName", "hiddepcode")) & "/" & form(box.Replace("txtHtmlFileName", "hidSpCode"))
         form(box) = "DS" & DateTime.Now.Ticks & ".html"
 
         Dim answer As String = Save(form)
@@ -105,24 +110,22 @@ Public Class DSDepWiseHtmlRptSettingsTests
         Assert.Contains("ShowError('Info','Data saved successfully')", answer)
         Assert.Contains("scrolltbl();", answer)
         Assert.Equal(form(box), Fields(answer)(box))
-        Assert.Contains(pair & "=" & form(box) & "|" & form(box.Replace("txtHtmlFileName", "hidRptfilename")), SavedNames())
+        Assert.Contains(AsSaved(form, box), SavedNames())
     End Sub
 
     <Fact>
     Public Sub SecondSaveOfARowReplacesTheFirst()
         Dim form As NameValueCollection = Fields(OpenPage())
         Dim box As String = FileNameBoxes(form).Last()
-        Dim dpCode As String = form(box.Replace("txtHtmlFileName", "hiddepcode")), spCode As String = form(box.Replace("txtHtmlFileName", "hidSpCode"))
-        Dim pair As String = dpCode & "/" & spCode
-        Query("DELETE FROM ds_dep_config WHERE dp_code = @p0 AND sp_code = @p1 RETURNING ''", dpCode, spCode)
+        Dim pair As String = AsSaved(form, box).Split("="c)(0)
+        Query("DELETE FROM ds_dep_config WHERE dp_code || '/' || sp_code = @p0 RETURNING ''", pair)
 
         For Each name As String In {"First.html", "Second.html"}
             form(box) = name
             Assert.Contains("Data saved successfully", Save(form))
         Next
 
-        Assert.Equal({pair & "=Second.html|" & form(box.Replace("txtHtmlFileName", "hidRptfilename"))},
-                     SavedNames().Where(Function(saved) saved.StartsWith(pair & "=")))
+        Assert.Equal({AsSaved(form, box)}, SavedNames().Where(Function(saved) saved.StartsWith(pair & "=")))
     End Sub
 
     <Fact>
