@@ -92,6 +92,7 @@ Public Class DischargeSummary_DSDepWiseHtmlRptSettings
             End If
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            RunScript("ShowError('Error','Error while saving');", True)
         End Try
 
 
