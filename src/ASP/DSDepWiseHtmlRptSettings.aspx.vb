@@ -394,7 +394,7 @@ Namespace ASP
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control8))
             panel.ID = "UpdatePanel3"
             ' Mono's UpdatePanel takes no attributes, so the style is set only where the panel does.
-            If TypeOf CObj(panel) Is IAttributeAccessor Then CType(CObj(panel), IAttributeAccessor).SetAttribute("style", "width: 100%;")
+            If TypeOf panel Is IAttributeAccessor Then CType(panel, IAttributeAccessor).SetAttribute("style", "width: 100%;")
             Return panel
         End Function
 
