@@ -42,12 +42,12 @@ Public Class DischargeSummary_DSDepWiseHtmlRptSettings
     Private Sub FillRepeater()
         Dim Domain As IPDischargeBLL = New IPDischargeBLL
 
-        Dim DtLoadSumHeading As DataTable = New DataTable
+        Dim DtDepHtmlRpt As DataTable
         Try
-            DtLoadSumHeading = Domain.GetDepHtmlfilename("", "")
+            DtDepHtmlRpt = Domain.GetDepHtmlfilename("", "")
             ' An empty table leaves the repeater unbound.
-            If DtLoadSumHeading.Rows.Count > 0 Then
-                rptDepHtmlRpt.DataSource = DtLoadSumHeading
+            If DtDepHtmlRpt.Rows.Count > 0 Then
+                rptDepHtmlRpt.DataSource = DtDepHtmlRpt
                 rptDepHtmlRpt.DataBind()
             End If
 
