@@ -61,20 +61,19 @@ Public Class DischargeSummary_DSDepWiseHtmlRptSettings
 
         Dim Domain As IPDischargeBLL = New IPDischargeBLL
         Try
-            Dim rptHtml As Repeater = rptDepHtmlRpt
-            If Not rptHtml.Items.Count <= 0 Then
-                For Each itm In CType(rptHtml.Items, RepeaterItemCollection)
+            If rptDepHtmlRpt.Items.Count > 0 Then
+                For Each itm In rptDepHtmlRpt.Items
 
-                    Dim filename As HtmlInputText = itm.FindControl("txtHtmlFileName")
+                    Dim txtHtmlFileName As HtmlInputText = itm.FindControl("txtHtmlFileName")
                     Dim hidRptname As HtmlInputHidden = itm.FindControl("hidRptfilename")
                     ' A row is saved when either the typed file name or the hidden report name has
                     ' a value; rows with both empty are skipped.
-                    If filename.Value <> "" Or hidRptname.Value <> "" Then
+                    If txtHtmlFileName.Value <> "" Or hidRptname.Value <> "" Then
                         Dim DepWiseRpt = New DepWiseRptSettingsDto
-                        DepWiseRpt.Dpcode = (CType(itm.FindControl("hiddepcode"), HtmlInputHidden).Value).ToString()
-                        DepWiseRpt.CrstlRptname = (CType(itm.FindControl("hidRptfilename"), HtmlInputHidden).Value).ToString()
-                        DepWiseRpt.HtmlRptName = (CType(itm.FindControl("txtHtmlFileName"), HtmlInputText).Value).ToString()
-                        DepWiseRpt.SpCode = (CType(itm.FindControl("hidSpCode"), HtmlInputHidden).Value).ToString()
+                        DepWiseRpt.Dpcode = CType(itm.FindControl("hiddepcode"), HtmlInputHidden).Value
+                        DepWiseRpt.CrstlRptname = hidRptname.Value
+                        DepWiseRpt.HtmlRptName = txtHtmlFileName.Value
+                        DepWiseRpt.SpCode = CType(itm.FindControl("hidSpCode"), HtmlInputHidden).Value
 
                         lstDepWiseRpt.Add(DepWiseRpt)
                     End If
